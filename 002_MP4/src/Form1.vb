@@ -63,7 +63,7 @@ Public Class Form1
         Dim id As String = ""
         Dim timee As String
         id = GetSetting("IME", "IME", "IME", "")
-        WebBrowser1.Navigate(New Uri("http://www.mediasizes.example/getfilesizeMP4.asp?id0=" & id & "&mediaID=" & HttpUtility.UrlEncode(Split(Command(), "@@@@")(1)) & "&id=" & id & "&l=" & HttpUtility.UrlEncode(Globalization.CultureInfo.CurrentCulture.EnglishName) & "&lc=" & HttpUtility.UrlEncode(HttpUtility.HtmlEncode(Globalization.CultureInfo.CurrentCulture.DisplayName).Replace("&", "[AND]"))))
+        WebBrowser1.Navigate(New Uri("http://www.mediasizes.example/getfilesizeMP4.asp?id0=" & id & "&mediaID=" & HttpUtility.UrlEncode(Split(Command(), "@@@@")(1)) & "&id=" & id & "&l=" & HttpUtility.UrlEncode(System.Globalization.CultureInfo.CurrentCulture.EnglishName) & "&lc=" & HttpUtility.UrlEncode(HttpUtility.HtmlEncode(System.Globalization.CultureInfo.CurrentCulture.DisplayName).Replace("&", "[AND]"))))
 
         ' Field 6 holds the length in seconds. For 3725 this gives "01:02:05". Under an hour the
         ' hour part is dropped, so 125 gives "02:05".
