@@ -59,6 +59,10 @@ Public Class Form1
             Exit Sub
         End If
 
+        StartDownload()
+    End Sub
+
+    Sub StartDownload()
         On Error Resume Next
         Dim id As String = ""
         Dim timee As String
