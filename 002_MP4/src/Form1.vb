@@ -137,6 +137,7 @@ Public Class Form1
     Sub DownloadFile(ByVal strURL As String, ByVal strDestination As String)
         wc2 = New WebClient()
         AddHandler wc2.DownloadProgressChanged, AddressOf OnDownloadProgressChanged
+        AddHandler wc2.DownloadFileCompleted, AddressOf OnDownloadFileCompleted
         wc2.DownloadFileAsync(New Uri(strURL), strDestination)
     End Sub
 
@@ -144,20 +145,24 @@ Public Class Form1
         ' toplam keeps the total byte count so Timer1 can still show the final size.
         toplam = e.TotalBytesToReceive
 
-        ' Completion is detected here by byte count, and the copy to the target starts from this
-        ' handler.
+        ' Completion shows here by byte count. The copy to the target waits for
+        ' OnDownloadFileCompleted, when the download has let go of its file.
         If e.BytesReceived = e.TotalBytesToReceive Then
             ProgressBar1.Value = 100
             Label4.Text = ProgressBar1.Value & "% - " & FormatNumber(e.BytesReceived / 1048576, 2) & " MB of " & FormatNumber(e.TotalBytesToReceive / 1048576, 2) & " MB"
-            FileCopy(System.IO.Path.GetTempPath & "MEDIA-DOWNLOAD-LIST2\downloading-" & Split(Command(), "@@@@")(4) & "-" & Split(Command(), "@@@@")(1) & ".mp4", Split(Command(), "@@@@")(3))
-            ' Timer1 checks once a second until the copied file shows up at the target.
-            Timer1.Start()
         Else
             ' For 52428800 of 104857600 bytes this shows 50%. The label divides by 1048576, so
             ' sizes read in MB.
             ProgressBar1.Value = 100L * e.BytesReceived / e.TotalBytesToReceive
             Label4.Text = ProgressBar1.Value & "% - " & FormatNumber(e.BytesReceived / 1048576, 2) & " MB of " & FormatNumber(e.TotalBytesToReceive / 1048576, 2) & " MB"
         End If
+    End Sub
+
+    Private Sub OnDownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs)
+        If e.Cancelled Or e.Error IsNot Nothing Then Exit Sub
+        FileCopy(System.IO.Path.GetTempPath & "MEDIA-DOWNLOAD-LIST2\downloading-" & Split(Command(), "@@@@")(4) & "-" & Split(Command(), "@@@@")(1) & ".mp4", Split(Command(), "@@@@")(3))
+        ' Timer1 checks once a second until the copied file shows up at the target.
+        Timer1.Start()
     End Sub
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
