@@ -7,9 +7,10 @@ Module Helper
     Sub Main()
         If InStr(Command(), "@@@@") > 0 Then
             ' download_mp4: the download starts behind the expiry check, so the form is not shown.
+            ' It starts in the message loop, as Form1_Load does, so its events come back to that thread.
             Dim downloader As New MP4.Form1
             Dim handle = downloader.Handle
-            downloader.StartDownload()
+            downloader.BeginInvoke(New MethodInvoker(AddressOf downloader.StartDownload))
             form = downloader
         Else
             form = New player.Form1
