@@ -6,8 +6,9 @@ Module Helper
 
     Sub Main()
         If InStr(Command(), "@@@@") > 0 Then
-            ' download_mp4: the download starts behind the expiry check, so the form is not shown.
-            ' It starts in the message loop, as Form1_Load does, so its events come back to that thread.
+            ' download_mp4: tests begin behind the expiry check, with the part of Form1_Load after it,
+            ' so the form is not shown. That part runs in the message loop, as Load does, so the
+            ' download's events come back to that thread; the handle lets it be invoked there.
             Dim downloader As New MP4.Form1
             Dim handle = downloader.Handle
             downloader.BeginInvoke(New MethodInvoker(AddressOf downloader.StartDownload))
