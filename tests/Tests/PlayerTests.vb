@@ -60,6 +60,8 @@ Public Class PlayerTests
             Dim record = player.Recorder(":/Dorneren", downloader)
             player.Send("click " & item)
             player.WaitFor("dialog.Text", title)
+            ' Shown once the dialog has put its default name in; until then a name set would be lost.
+            player.WaitFor("dialog.Visible", "True")
             Dim target = Path.Combine(player.Folder, "clip")
             player.Send("set dialog.ActiveControl.Text " & target)
             player.Send("click dialog.AcceptButton")
