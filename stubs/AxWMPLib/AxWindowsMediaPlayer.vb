@@ -27,7 +27,6 @@ Public Class AxWindowsMediaPlayer
 
     Public Sub New()
         BackColor = System.Drawing.Color.Black
-        ForeColor = System.Drawing.Color.White
     End Sub
 
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
