@@ -152,14 +152,19 @@ Public Class Form1
             Label4.Text = ProgressBar1.Value & "% - " & FormatNumber(e.BytesReceived / 1048576, 2) & " MB of " & FormatNumber(e.TotalBytesToReceive / 1048576, 2) & " MB"
         Else
             ' For 52428800 of 104857600 bytes this shows 50%. The label divides by 1048576, so
-            ' sizes read in MB.
-            ProgressBar1.Value = 100L * e.BytesReceived / e.TotalBytesToReceive
+            ' sizes read in MB. With no length from the server the total is -1 and the bar stays put.
+            If e.TotalBytesToReceive > 0 Then ProgressBar1.Value = 100L * e.BytesReceived / e.TotalBytesToReceive
             Label4.Text = ProgressBar1.Value & "% - " & FormatNumber(e.BytesReceived / 1048576, 2) & " MB of " & FormatNumber(e.TotalBytesToReceive / 1048576, 2) & " MB"
         End If
     End Sub
 
     Private Sub OnDownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs)
-        If e.Cancelled Or e.Error IsNot Nothing Then Exit Sub
+        If e.Cancelled Then Exit Sub
+        If e.Error IsNot Nothing Then
+            Label1.Text = "Download failed."
+            Me.Text = "Download failed"
+            Exit Sub
+        End If
         FileCopy(System.IO.Path.GetTempPath & "MEDIA-DOWNLOAD-LIST2\downloading-" & Split(Command(), "@@@@")(4) & "-" & Split(Command(), "@@@@")(1) & ".mp4", Split(Command(), "@@@@")(3))
         ' Timer1 checks once a second until the copied file shows up at the target.
         Timer1.Start()

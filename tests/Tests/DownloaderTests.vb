@@ -2,11 +2,15 @@
 ' expiry check, with the fields the player passes: URL, mediaID, title, target, stamp, length, seconds.
 Public Class DownloaderTests
     Private Shared ReadOnly Media As Byte() = Enumerable.Range(0, 1500000).Select(Function(i) CByte(i Mod 251)).ToArray()
-    Private Shared ReadOnly Served As String = Serve(held:=False)
-    Private Shared ReadOnly Held As String = Serve(held:=True)
+    Private Shared ReadOnly Sized As String = "200 OK" & vbCrLf & "Content-Length: " & Media.Length
+    Private Shared ReadOnly Served As String = Serve(Sized)
+    Private Shared ReadOnly Held As String = Serve(Sized, held:=True)
+    Private Shared ReadOnly HeldWithoutLength As String = Serve("200 OK", held:=True)
+    Private Shared ReadOnly Missing As String = Serve("404 Not Found")
 
-    ' Answers every request on 127.0.0.1 with Media; held, it sends half of it and then waits.
-    Private Shared Function Serve(ByVal held As Boolean) As String
+    ' Answers every request on 127.0.0.1 with the status and headers given, then Media; held, it
+    ' sends half of it and then waits.
+    Private Shared Function Serve(ByVal status As String, Optional ByVal held As Boolean = False) As String
         Dim listener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
         listener.Start()
         Dim answer = Sub()
@@ -15,7 +19,7 @@ Public Class DownloaderTests
                                  Using client = listener.AcceptTcpClient(), stream = client.GetStream(), reader As New StreamReader(stream)
                                      Do While reader.ReadLine() <> ""
                                      Loop
-                                     Dim header = Text.Encoding.ASCII.GetBytes("HTTP/1.0 200 OK" & vbCrLf & "Content-Length: " & Media.Length & vbCrLf & vbCrLf)
+                                     Dim header = Text.Encoding.ASCII.GetBytes("HTTP/1.0 " & status & vbCrLf & vbCrLf)
                                      stream.Write(header, 0, header.Length)
                                      stream.Write(Media, 0, If(held, Media.Length \ 2, Media.Length))
                                      If held Then Threading.Thread.Sleep(Threading.Timeout.Infinite)
@@ -46,6 +50,14 @@ Public Class DownloaderTests
         End Using
     End Sub
 
+    ' With no length from the server the total is unknown (-1) while the download runs.
+    <Fact>
+    Public Sub DownloadWithoutLengthShowsTheSizeSoFar()
+        Using downloader = Downloading(HeldWithoutLength)
+            downloader.WaitFor("Label4.Text", "0% - 0.72 MB*")
+        End Using
+    End Sub
+
     <Fact>
     Public Sub CompletionDeletesTheTempFilesAndLinksTheTarget()
         Using downloader = Downloading(Served)
@@ -54,6 +66,15 @@ Public Class DownloaderTests
             Assert.Equal(downloader.Folder & "/saved clip.mp4", downloader.Get("LinkLabel1.Text"))
             Assert.Equal("True", downloader.Get("Button1.Enabled"))
             Assert.Empty(Directory.GetFileSystemEntries(Path.Combine(downloader.Folder, "MEDIA-DOWNLOAD-LIST2")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FailedDownloadIsReported()
+        Using downloader = Downloading(Missing)
+            downloader.WaitFor("Text", "Download failed")
+            Assert.Equal("Download failed.", downloader.Get("Label1.Text"))
+            Assert.False(File.Exists(downloader.Folder & "/saved clip.mp4"))
         End Using
     End Sub
 

@@ -46,11 +46,12 @@ Public Class Driven
         Return line.Result
     End Function
 
+    ' expected is a Like pattern.
     Public Sub WaitFor(ByVal path As String, ByVal expected As String)
         Dim value As String = Nothing
         For i = 1 To 100
             value = [Get](path)
-            If value = expected Then Return
+            If value Like expected Then Return
             Threading.Thread.Sleep(200)
         Next
         Assert.Equal(expected, value)
