@@ -224,7 +224,7 @@ Private now1 As String = ""
         If Dir(System.IO.Path.GetTempPath() & "MEDIA-DOWNLOAD-LIST2\downloading-" & now1 & "-" & Label1.Text & ".txt") = "" Then
         Else
             Timer1.Stop()
-            FileCopy(System.IO.Path.GetTempPath() & "\MEDIA-DOWNLOAD-LIST2\downloading-" & Label1.Text & ".mp3", Label3.Text)
+            FileCopy(System.IO.Path.GetTempPath() & "\MEDIA-DOWNLOAD-LIST2\downloading-" & now1 & "-" & Label1.Text & LCase(Microsoft.VisualBasic.Right(Label3.Text, 4)), Label3.Text)
             Exit Sub
         End If
         Dim str As String = System.IO.Path.GetTempPath() & "MEDIA-DOWNLOAD-LIST2\downloading-" & now1 & "-" & Label1.Text & "_.dat"
