@@ -30,7 +30,7 @@ Partial Class Form1
         Me.MenuStrip1 = New System.Windows.Forms.MenuStrip
         Me.FileToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.DownloadToComputerToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
-        Me.PleaseWaitToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
+        Me.SaveAudioToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.ToolStripMenuItem1 = New System.Windows.Forms.ToolStripSeparator
         Me.ExitToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.HelpToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
@@ -89,7 +89,7 @@ Partial Class Form1
         '
         'FileToolStripMenuItem
         '
-        Me.FileToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.DownloadToComputerToolStripMenuItem, Me.PleaseWaitToolStripMenuItem, Me.ToolStripMenuItem1, Me.ExitToolStripMenuItem})
+        Me.FileToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.DownloadToComputerToolStripMenuItem, Me.SaveAudioToolStripMenuItem, Me.ToolStripMenuItem1, Me.ExitToolStripMenuItem})
         Me.FileToolStripMenuItem.Name = "FileToolStripMenuItem"
         Me.FileToolStripMenuItem.Size = New System.Drawing.Size(37, 20)
         Me.FileToolStripMenuItem.Text = "File"
@@ -102,13 +102,13 @@ Partial Class Form1
         Me.DownloadToComputerToolStripMenuItem.Size = New System.Drawing.Size(141, 22)
         Me.DownloadToComputerToolStripMenuItem.Text = "Please wait..."
         '
-        'PleaseWaitToolStripMenuItem
+        'SaveAudioToolStripMenuItem
         '
-        Me.PleaseWaitToolStripMenuItem.Enabled = False
-        Me.PleaseWaitToolStripMenuItem.Image = My.Resources.Resources.shell32_16824
-        Me.PleaseWaitToolStripMenuItem.Name = "PleaseWaitToolStripMenuItem"
-        Me.PleaseWaitToolStripMenuItem.Size = New System.Drawing.Size(141, 22)
-        Me.PleaseWaitToolStripMenuItem.Text = "Please wait..."
+        Me.SaveAudioToolStripMenuItem.Enabled = False
+        Me.SaveAudioToolStripMenuItem.Image = My.Resources.Resources.shell32_16824
+        Me.SaveAudioToolStripMenuItem.Name = "SaveAudioToolStripMenuItem"
+        Me.SaveAudioToolStripMenuItem.Size = New System.Drawing.Size(141, 22)
+        Me.SaveAudioToolStripMenuItem.Text = "Please wait..."
         '
         'ToolStripMenuItem1
         '
@@ -317,7 +317,7 @@ Partial Class Form1
     Friend WithEvents Timer1 As System.Windows.Forms.Timer
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label3 As System.Windows.Forms.Label
-    Friend WithEvents PleaseWaitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SaveAudioToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents HelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents AboutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip

@@ -199,8 +199,8 @@ Private now1 As String = ""
             AxWindowsMediaPlayer1.URL = TextBox1.Text
             DownloadToComputerToolStripMenuItem.Enabled = True
             DownloadToComputerToolStripMenuItem.Text = "Save video (MP4)"
-            PleaseWaitToolStripMenuItem.Text = "Save audio (MP3)"
-            PleaseWaitToolStripMenuItem.Enabled = True
+            SaveAudioToolStripMenuItem.Text = "Save audio (MP3)"
+            SaveAudioToolStripMenuItem.Enabled = True
 
         End If
 
@@ -235,7 +235,7 @@ Private now1 As String = ""
 
     End Sub
 
-    Private Sub PleaseWaitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PleaseWaitToolStripMenuItem.Click
+    Private Sub SaveAudioToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveAudioToolStripMenuItem.Click
         now1 = System.DateTime.Now.Hour & System.DateTime.Now.Minute & System.DateTime.Now.Second & System.DateTime.Now.Day & System.DateTime.Now.Month & System.DateTime.Now.Year
         dialoggoster2()
     End Sub

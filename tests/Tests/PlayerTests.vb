@@ -25,8 +25,8 @@ Public Class PlayerTests
             Assert.Equal("False", player.Get("Timer2.Enabled"))
             Assert.Equal("Save video (MP4)", player.Get("DownloadToComputerToolStripMenuItem.Text"))
             Assert.Equal("True", player.Get("DownloadToComputerToolStripMenuItem.Enabled"))
-            Assert.Equal("Save audio (MP3)", player.Get("PleaseWaitToolStripMenuItem.Text"))
-            Assert.Equal("True", player.Get("PleaseWaitToolStripMenuItem.Enabled"))
+            Assert.Equal("Save audio (MP3)", player.Get("SaveAudioToolStripMenuItem.Text"))
+            Assert.Equal("True", player.Get("SaveAudioToolStripMenuItem.Enabled"))
             Assert.Equal("True", player.Get("ToolStripLabel1.Enabled"))
             Assert.Equal("True", player.Get("ToolStripLabel3.Enabled"))
             Assert.False(File.Exists(Path.Combine(player.MediaFolder, "3.txt")))
@@ -54,7 +54,7 @@ Public Class PlayerTests
 
     <Theory>
     <InlineData("DownloadToComputerToolStripMenuItem", "download_mp4.exe", "Save MP4 as...", ".mp4")>
-    <InlineData("PleaseWaitToolStripMenuItem", "download_mp3.exe", "Save MP3 as...", ".mp3")>
+    <InlineData("SaveAudioToolStripMenuItem", "download_mp3.exe", "Save MP3 as...", ".mp3")>
     Public Sub SaveStartsTheDownloaderFromTheInstallFolder(ByVal item As String, ByVal downloader As String, ByVal title As String, ByVal extension As String)
         Using player = Playing()
             Dim record = player.Recorder(":/Dorneren", downloader)
