@@ -1,4 +1,4 @@
-' download_mp4's jobs, through its Form1 in tests/Helper, which starts the download behind the
+' What download_mp4 does, through its Form1 in tests/Helper, which starts the download behind the
 ' expiry check, with the fields the player passes: URL, mediaID, title, target, stamp, length, seconds.
 Public Class DownloaderTests
     Private Shared ReadOnly Media As Byte() = Enumerable.Range(0, 1500000).Select(Function(i) CByte(i Mod 251)).ToArray()

@@ -1,4 +1,4 @@
-' The player's jobs, through its Form1 as the suite starts it: <mediaID>---TITLE---<title>---TITLE---<seconds>.
+' What the player does, through its Form1 as the suite starts it: <mediaID>---TITLE---<title>---TITLE---<seconds>.
 Public Class PlayerTests
     Private Const Start = "m1---TITLE---A%20%22clip%22%3A%20b%26amp%3Bc---TITLE---125"
 
